@@ -629,10 +629,10 @@ Public Class RptMT0571_Out
 
                         End If
 
-                        ' A flag of 10 adds a row reading "自由選択" with an empty TO and TOFLAG 0, so
+                        ' A flag of 10 or 11 adds a row reading "自由選択" with an empty TO and TOFLAG 0, so
                         ' no range prints. For the store slot, this row and the one above can both
                         ' be added.
-                        If .gudt項目Data(i).mintFlag = 10 Or .gudt項目Data(i).mintFlag = 10 Then
+                        If .gudt項目Data(i).mintFlag = 10 Or .gudt項目Data(i).mintFlag = 11 Then
                             '検索条件格納配列数を+1する。
                             intJ = intJ + 1
 
