@@ -24,7 +24,7 @@ Public Class Frmプリント範囲
     Friend txt委託From As New TextBox, txt委託To As New TextBox
     Friend txtレポートFrom As New TextBox, txtレポートTo As New TextBox
     Friend txtレジFrom As New TextBox, txtレジTo As New TextBox
-    Friend txt品番From As New TextBox, txt品番to As New TextBox
+    Friend txt品番From As New TextBox, txt品番To As New TextBox
     Friend txtカラーFrom As New TextBox, txtカラーTo As New TextBox
     Friend txtサイズFrom As New TextBox, txtサイズTo As New TextBox
     Friend txt季節From As New TextBox, txt季節To As New TextBox
@@ -50,7 +50,7 @@ Public Class Frmプリント範囲
             txt年月日From, txt年月日２From, txt年月日３From, txt年月日４From}
         Dim txtTo() As TextBox = {Nothing, txt店舗To, txt年月To, txt日付To, txt大分類To, txt分類To,
             txt部門To, txt仕入先To, txtメーカーTo, txt商品To, txt得意先To, txt担当者To, txtクラスTo,
-            txt委託To, txtレポートTo, txtレジTo, txt品番to, txtカラーTo, txtサイズTo, txt季節To,
+            txt委託To, txtレポートTo, txtレジTo, txt品番To, txtカラーTo, txtサイズTo, txt季節To,
             txt年月日To, txt年月日２To, txt年月日３To, txt年月日４To}
 
         If gintIni処理店舗 <> 99999 Then

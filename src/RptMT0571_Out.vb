@@ -10,10 +10,10 @@ Public Class RptMT0571_Out
     ''' </summary>
     Dim mintI As Integer = 0 'カウント用（数値）
     ''' <summary>
-    ''' i drives the alternating row shading in Detail_Format. DataInitialize resets it to 0, so the
-    ''' starting value 1 here is never used.
+    ''' mintDetailCount drives the alternating row shading in Detail_Format. DataInitialize resets
+    ''' it to 0, so the starting value 1 here is never used.
     ''' </summary>
-    Dim i As Integer = 1 'カウント用（数値）
+    Dim mintDetailCount As Integer = 1 'カウント用（数値）
     Dim mintGyo As Integer ' *** 2010/08/12 ADD ***
     Dim mintDataMax As Integer
     ''' <summary>
@@ -117,7 +117,7 @@ Public Class RptMT0571_Out
     Private lblH01 As DataDynamics.ActiveReports.Label
     Private lblTENPO As DataDynamics.ActiveReports.Label
     Private lblSYOHN As DataDynamics.ActiveReports.Label
-    Private lblNmae As DataDynamics.ActiveReports.Label
+    Private lblName As DataDynamics.ActiveReports.Label
     Private lblSYOHNNM As DataDynamics.ActiveReports.Label
     Private lblBUMONNM As DataDynamics.ActiveReports.Label
     Private lblBUMON As DataDynamics.ActiveReports.Label
@@ -216,7 +216,7 @@ Public Class RptMT0571_Out
         Me.lblH01 = CType(Me.GroupHeader1.Controls(57), DataDynamics.ActiveReports.Label)
         Me.lblTENPO = CType(Me.Detail.Controls(0), DataDynamics.ActiveReports.Label)
         Me.lblSYOHN = CType(Me.Detail.Controls(1), DataDynamics.ActiveReports.Label)
-        Me.lblNmae = CType(Me.Detail.Controls(2), DataDynamics.ActiveReports.Label)
+        Me.lblName = CType(Me.Detail.Controls(2), DataDynamics.ActiveReports.Label)
         Me.lblSYOHNNM = CType(Me.Detail.Controls(3), DataDynamics.ActiveReports.Label)
         Me.lblBUMONNM = CType(Me.Detail.Controls(4), DataDynamics.ActiveReports.Label)
         Me.lblBUMON = CType(Me.Detail.Controls(5), DataDynamics.ActiveReports.Label)
@@ -271,10 +271,10 @@ Public Class RptMT0571_Out
         'フォームインスタンス.Fields("フィールド名").Value() = データベースフィールド
         'フォームインスタンス.Fields("フィールド名").Value() = thisapplication.フィールド（文字列）
         'フォームインスタンス.Fields("フィールド名").Value() = thisapplication.フィールド（数値）
-        i = 0
-        ' The shading counter i is reset to 0 just above, so the first detail row of each run is
-        ' shaded. TCD holds 999999 until the first fetch replaces it with the store code, or with
-        ' "" under the store lock.
+        mintDetailCount = 0
+        ' The shading counter mintDetailCount is reset to 0 just above, so the first detail row of
+        ' each run is shaded. TCD holds 999999 until the first fetch replaces it with the store
+        ' code, or with "" under the store lock.
         Fields("TCD").Value = 999999
         Fields("TITLE").Value = gHeaderTitle
         Fields("PGMID").Value = gstrPGMID
@@ -294,7 +294,7 @@ Public Class RptMT0571_Out
     ''' Called once per detail row. It copies row mintI of gdtbMain into the report fields, or sets
     ''' EOF after the last row.
     ''' </summary>
-    Private Sub RptMT0571_Out2_FetchData(ByVal sender As Object, ByVal eArgs As DataDynamics.ActiveReports.ActiveReport.FetchEventArgs) Handles Me.FetchData
+    Private Sub RptMT0571_Out_FetchData(ByVal sender As Object, ByVal eArgs As DataDynamics.ActiveReports.ActiveReport.FetchEventArgs) Handles Me.FetchData
 
         Dim intpage As Integer = 0
 
@@ -381,13 +381,13 @@ Public Class RptMT0571_Out
         Me.Detail.AddBookmark("(店舗:" & Me.lblTENPOCD.Text & ")" & Me.lblTENPONM.Text & _
                               "\(商品:" & Me.lblSYOHN.Text & ")" & Me.lblSYOHNNM.Text.Trim)
         ' 明細の色（行）を設定
-        If i Mod 2 = 0 Then
+        If mintDetailCount Mod 2 = 0 Then
             Me.Detail.BackColor = System.Drawing.Color.Gainsboro
         Else
             ' Nothing for a Color is Color.Empty, which leaves the row without a fill.
             Me.Detail.BackColor = Nothing
         End If
-        i += 1
+        mintDetailCount += 1
     End Sub
 
     ''' <summary>
@@ -409,7 +409,7 @@ Public Class RptMT0571_Out
         '**
         '**初期化ルーチン
         '**
-        Call subdtbTilet_New_Set(dtbTitle)
+        Call subdtbTitle_New_Set(dtbTitle)
 
         '**
         '** データテーブルの格納
@@ -560,7 +560,7 @@ Public Class RptMT0571_Out
     ''' Adds the five columns to a table that has none yet. Calling it twice on the same table
     ''' throws on the duplicate column names.
     ''' </summary>
-    Private Sub subdtbTilet_New_Set(ByRef dtbtitle As DataTable)
+    Private Sub subdtbTitle_New_Set(ByRef dtbtitle As DataTable)
 
         dtbtitle.Clear()
         dtbtitle.Columns.Add("NAME", Type.GetType("System.String"))
@@ -589,8 +589,6 @@ Public Class RptMT0571_Out
 
         Dim dtrheader As DataRow
 
-        ' This i is local to the loop and shadows the class field i, so the row-shading counter is
-        ' not changed by building the header.
         For i As Integer = 1 To 23
             With gFrmプリント範囲
                 Select Case i
@@ -1020,7 +1018,7 @@ Public Class RptMT0571_Out
                             '検索条件値　From
                             dtrheader.Item("FROM") = gFrmプリント範囲.txt品番From.Text
                             '検索条件値　To
-                            dtrheader.Item("TO") = gFrmプリント範囲.txt品番to.Text
+                            dtrheader.Item("TO") = gFrmプリント範囲.txt品番To.Text
                             '検索条件値　
                             dtrheader.Item("TOFLAG") = .gudt項目Data(i).mintToTxtFlag
 
