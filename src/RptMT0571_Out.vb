@@ -296,8 +296,6 @@ Public Class RptMT0571_Out
     ''' </summary>
     Private Sub RptMT0571_Out_FetchData(ByVal sender As Object, ByVal eArgs As DataDynamics.ActiveReports.ActiveReport.FetchEventArgs) Handles Me.FetchData
 
-        Dim intpage As Integer = 0
-
         'Main最後だったらEOFをTrueにする
         If mintI > mintDitailMax - 1 Then
             eArgs.EOF = True
@@ -325,9 +323,9 @@ Public Class RptMT0571_Out
             ' TENPOCD and TCD carry the same code, and TENPONM and TNM the same name. The last "0"
             ' placeholder makes store 0 print as "0".
             Fields("TENPOCD").Value = Format(Row_M("TENPO"), "####0")
-            Fields("TENPONM").Value = fncTenpo_Nm_Get(CInt(Row_M("TENPO")))
+            Fields("TENPONM").Value = fncTenpo_Nm_Get(intTenpo)
             Fields("TCD").Value = Format(Row_M("TENPO"), "####0")
-            Fields("TNM").Value = fncTenpo_Nm_Get(CInt(Row_M("TENPO")))
+            Fields("TNM").Value = fncTenpo_Nm_Get(intTenpo)
         End If
         ' Eight digits are split 4/2/2: 12345678 prints "1234/56/78". Fewer digits are padded with
         ' zeros on the left, so 1234567 prints "0123/45/67".
@@ -345,7 +343,7 @@ Public Class RptMT0571_Out
         Fields("UKIN").Value = Format(Row_M("UKIN"), "##,##0")
         ' KINKYU 1 to 5 are the same five kinds, in the same order, as the check boxes listed in
         ' lbl11.
-        Select Case CInt(intKINKYU)
+        Select Case intKINKYU
 
             Case 1
                 Fields("MEMO").Value = "発注緊急登録"
