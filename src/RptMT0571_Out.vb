@@ -426,8 +426,8 @@ Public Class RptMT0571_Out
         oDataView.Sort = strsort
 
 
-        For Each Dataview As DataRowView In oDataView
-            dtbTitle_clone.ImportRow(Dataview.Row)
+        For Each drvTitle As DataRowView In oDataView
+            dtbTitle_clone.ImportRow(drvTitle.Row)
         Next
         ' The unsorted rows are dropped before the variable is pointed at the sorted copy, and
         ' Sub検索条件設定 reads only the sorted copy.
